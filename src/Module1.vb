@@ -1911,7 +1911,7 @@ Module Module1
             ' program no longer holds the file open when Notepad reads it.
             SW.Close()
             Dim location As String
-            location = (My.Computer.FileSystem.SpecialDirectories.Temp & "\MalRun.log")
+            location = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "MalRun.log")
             ' Process.Start launches Notepad with the log path as its argument and returns at
             ' once. The console keeps running and waits for a key while Notepad stays open on its
             ' own.
