@@ -94,7 +94,7 @@ Public Class ProgramTests
             End If
             program.WaitForExit()
             Assert.Equal(0, program.ExitCode)
-            Return output.Result.Replace(vbCrLf, vbLf)
+            Return output.Result
         End Using
     End Function
 
