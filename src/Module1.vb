@@ -87,9 +87,8 @@ Module Module1
             Try
                 Dim filePath As String = folder & "\custom.ini"
                 Dim objReader As New System.IO.StreamReader(filePath)
-                ' This handler wraps the whole read loop. The first exception, such as access
-                ' denied from Kill or a process that exits before it is killed, ends processing of
-                ' custom.ini, so names on later lines are not tried in this run.
+                ' This handler wraps the whole read loop. A read error ends processing of
+                ' custom.ini; a failed kill is caught per instance below.
                 Try
                     Do While objReader.Peek() > -1
                         ' GetProcessesByName compares against the process name without its
@@ -101,13 +100,17 @@ Module Module1
                         For Each c As Process In Process.GetProcessesByName(objReader.ReadLine().ToString())
                             ' Kill asks the system to end the process and returns without waiting
                             ' for it to exit. It throws if the process has already exited or this
-                            ' program lacks the rights to end it.
-                            c.Kill()
-                            Console.WriteLine("Custom process rule detected and terminated:")
-                            ' This prints the Process object's text form as the console record of
-                            ' which instance was ended.
-                            Console.WriteLine(c.ToString)
-                            Console.WriteLine("")
+                            ' program lacks the rights to end it; that instance is then skipped
+                            ' unprinted, and the other instances and lines are still tried.
+                            Try
+                                c.Kill()
+                                Console.WriteLine("Custom process rule detected and terminated:")
+                                ' This prints the Process object's text form as the console record of
+                                ' which instance was ended.
+                                Console.WriteLine(c.ToString)
+                                Console.WriteLine("")
+                            Catch ex As Exception
+                            End Try
                         Next c
                     Loop
                 Catch ex As Exception
