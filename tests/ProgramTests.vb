@@ -36,11 +36,18 @@ Public Class ProgramTests
 
     ''' <summary>
     ''' Starts a copy of /bin/sleep under the given name, which is the name the program finds.
+    ''' With asNobody, it runs as user nobody, which a run with dropCapabilities may not kill.
     ''' </summary>
-    Private Function StartTarget(name As String) As Process
+    Private Function StartTarget(name As String, Optional asNobody As Boolean = False) As Process
         Dim file As String = Path.Combine(Work, name)
         If Not IO.File.Exists(file) Then IO.File.Copy("/bin/sleep", file)
-        Dim target As Process = Process.Start(file, "60")
+        Dim target As Process
+        If asNobody Then
+            IO.File.SetUnixFileMode(Work, IO.File.GetUnixFileMode(Work) Or UnixFileMode.OtherExecute)
+            target = Process.Start("setpriv", {"--reuid=65534", "--regid=65534", "--clear-groups", file, "60"})
+        Else
+            target = Process.Start(file, "60")
+        End If
         Targets.Add(target)
         Return target
     End Function
@@ -53,6 +60,8 @@ Public Class ProgramTests
     ''' Runs the program once and returns all it printed, the Notepad stand-in's output included.
     ''' With a custom.ini, the run gets its own copy of the program's folder, as the file is read
     ''' beside the .exe. With messageBox, one message box must appear and is dismissed.
+    ''' With dropCapabilities, it runs as root with CAP_SYS_PTRACE alone: it sees every process's
+    ''' name, but may neither kill another user's process nor write to a folder it lacks rights on.
     ''' </summary>
     Private Function Run(Optional customIni As String = Nothing, Optional messageBox As Boolean = False,
                          Optional dropCapabilities As Boolean = False) As String
@@ -69,7 +78,7 @@ Public Class ProgramTests
         Dim info As New ProcessStartInfo("mono") With {.RedirectStandardInput = True, .RedirectStandardOutput = True}
         If dropCapabilities Then
             info.FileName = "setpriv"
-            For Each argument In {"--inh-caps=-all", "--bounding-set=-all", "--", "mono"}
+            For Each argument In {"--inh-caps=-all", "--bounding-set=-all,+sys_ptrace", "--", "mono"}
                 info.ArgumentList.Add(argument)
             Next
         End If
@@ -125,6 +134,19 @@ Public Class ProgramTests
         AssertKilled(second)
         Assert.False(File.Exists(Log))
         Assert.Contains(CleanSummary, output)
+    End Sub
+
+    <Fact>
+    Public Sub FailedCustomKillStillAppliesTheLaterRules()
+        Dim foreign As Process = StartTarget("malrunforeign", asNobody:=True)
+        Dim target As Process = StartTarget("malruncustomrule")
+
+        Dim output As String = Run("malrunforeign" & vbLf & "malruncustomrule" & vbLf, dropCapabilities:=True)
+
+        AssertKilled(target)
+        Assert.False(foreign.HasExited)
+        Assert.Contains("Custom process rule detected and terminated:" & vbLf & "System.Diagnostics.Process (malruncustomrule)" & vbLf, output)
+        Assert.DoesNotContain("(malrunforeign)", output)
     End Sub
 
     <Fact>
