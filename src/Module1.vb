@@ -97,7 +97,7 @@ Module Module1
                         ' trailing space matches nothing. One line can match several running
                         ' instances, and all of them are killed. ReadLine cannot return Nothing
                         ' here because Peek has just confirmed there is more to read.
-                        For Each c As Process In Process.GetProcessesByName(objReader.ReadLine().ToString())
+                        For Each c As Process In Process.GetProcessesByName(objReader.ReadLine())
                             ' Kill asks the system to end the process and returns without waiting
                             ' for it to exit. It throws if the process has already exited or this
                             ' program lacks the rights to end it; that instance is then skipped
@@ -121,7 +121,6 @@ Module Module1
                 objReader.Close()
             Catch ex As Exception
             End Try
-        Else
         End If
 
         '                         SUPER MALWARE SEARCH BELOW
