@@ -89,11 +89,21 @@ Public Class ProgramTests
         Using program As Process = Process.Start(info)
             Dim output As Task(Of String) = program.StandardOutput.ReadToEndAsync()
             If messageBox Then
-                Using dismiss As Process = Process.Start("xdotool", {"search", "--sync", "--name", "^MalRunDestroyer$", "windowfocus", "key", "Return"})
-                    Dim dismissed As Boolean = dismiss.WaitForExit(30000)
-                    If Not dismissed Then dismiss.Kill()
-                    Assert.True(dismissed, "no message box appeared")
-                End Using
+                ' A box that is still starting up may miss the key, so Return is sent until it is gone.
+                Dim shown As Boolean = False
+                Dim deadline As Date = Date.Now.AddSeconds(30)
+                Do While Date.Now < deadline
+                    Using dismiss As Process = Process.Start("xdotool", {"search", "--onlyvisible", "--name", "^MalRunDestroyer$", "windowfocus", "key", "Return"})
+                        dismiss.WaitForExit()
+                        If dismiss.ExitCode = 0 Then
+                            shown = True
+                        ElseIf shown Then
+                            Exit Do
+                        End If
+                    End Using
+                    Threading.Thread.Sleep(500)
+                Loop
+                Assert.True(shown, "no message box appeared")
             End If
             program.StandardInput.Write("x")
             program.StandardInput.Close()
