@@ -56,6 +56,20 @@ Public Class ProgramTests
         Assert.True(target.WaitForExit(10000), "the process is still running")
     End Sub
 
+    ''' <summary>Runs xdotool and returns what it printed.</summary>
+    Private Shared Function Xdotool(ParamArray arguments As String()) As String
+        Using tool As Process = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.RedirectStandardOutput = True})
+            Dim printed As String = tool.StandardOutput.ReadToEnd()
+            tool.WaitForExit()
+            Return printed
+        End Using
+    End Function
+
+    ''' <summary>The ids of the program's visible message boxes; an empty first one when there are none.</summary>
+    Private Shared Function VisibleBoxes() As String()
+        Return Xdotool("search", "--onlyvisible", "--name", "^MalRunDestroyer$").Split(vbLf)
+    End Function
+
     ''' <summary>
     ''' Runs the program once and returns all it printed, the Notepad stand-in's output included.
     ''' With a custom.ini, the run gets its own copy of the program's folder, as the file is read
@@ -89,21 +103,19 @@ Public Class ProgramTests
         Using program As Process = Process.Start(info)
             Dim output As Task(Of String) = program.StandardOutput.ReadToEndAsync()
             If messageBox Then
-                ' A box that is still starting up may miss the key, so Return is sent until it is gone.
-                Dim shown As Boolean = False
+                ' A box that is still starting up may miss a single key, so Return goes to this one box
+                ' until it is gone. A second box is left open, and the run then does not end.
                 Dim deadline As Date = Date.Now.AddSeconds(30)
-                Do While Date.Now < deadline
-                    Using dismiss As Process = Process.Start("xdotool", {"search", "--onlyvisible", "--name", "^MalRunDestroyer$", "windowfocus", "key", "Return"})
-                        dismiss.WaitForExit()
-                        If dismiss.ExitCode = 0 Then
-                            shown = True
-                        ElseIf shown Then
-                            Exit Do
-                        End If
-                    End Using
+                Dim box As String = ""
+                Do While box = "" AndAlso Date.Now < deadline
+                    Threading.Thread.Sleep(500)
+                    box = VisibleBoxes()(0)
+                Loop
+                Assert.True(box <> "", "no message box appeared")
+                Do While VisibleBoxes().Contains(box) AndAlso Date.Now < deadline
+                    Xdotool("windowfocus", box, "key", "Return")
                     Threading.Thread.Sleep(500)
                 Loop
-                Assert.True(shown, "no message box appeared")
             End If
             program.StandardInput.Write("x")
             program.StandardInput.Close()
